@@ -11,12 +11,12 @@ Module USB_IOminiA
     Private Declare Function MPUSBOpen Lib "mpusbapi_vb.dll" (ByVal instance As Int32, ByVal pVID_PID As String, ByVal pEP As String, ByVal dwDir As Int32, ByVal dwReserved As Int32) As Int32
     Private Declare Function MPUSBClose Lib "mpusbapi_vb.dll" (ByVal handle As Int32) As Int32
     ''' <summary>
-    ''' pData takes a raw 32-bit address, so every caller pins its byte array with a GCHandle for
+    ''' pData takes the buffer's address, so every caller pins its byte array with a GCHandle for
     ''' the length of the call and frees it on every exit path.
     ''' </summary>
-    Private Declare Function MPUSBRead Lib "mpusbapi_vb.dll" (ByVal handle As Int32, ByVal pData As Int32, ByVal dwLen As Int32, ByRef pLength As Int32, ByVal dwMilliseconds As Int32) As Int32
-    Private Declare Function MPUSBWrite Lib "mpusbapi_vb.dll" (ByVal handle As Int32, ByVal pData As Int32, ByVal dwLen As Int32, ByRef pLength As Int32, ByVal dwMilliseconds As Int32) As Int32
-    Private Declare Function MPUSBReadInt Lib "mpusbapi_vb.dll" (ByVal handle As Int32, ByVal pData As Int32, ByVal dwLen As Int32, ByRef pLength As Int32, ByVal dwMilliseconds As Int32) As Int32
+    Private Declare Function MPUSBRead Lib "mpusbapi_vb.dll" (ByVal handle As Int32, ByVal pData As IntPtr, ByVal dwLen As Int32, ByRef pLength As Int32, ByVal dwMilliseconds As Int32) As Int32
+    Private Declare Function MPUSBWrite Lib "mpusbapi_vb.dll" (ByVal handle As Int32, ByVal pData As IntPtr, ByVal dwLen As Int32, ByRef pLength As Int32, ByVal dwMilliseconds As Int32) As Int32
+    Private Declare Function MPUSBReadInt Lib "mpusbapi_vb.dll" (ByVal handle As Int32, ByVal pData As IntPtr, ByVal dwLen As Int32, ByRef pLength As Int32, ByVal dwMilliseconds As Int32) As Int32
     '*** End of MCHPUSB.DLL Required API Declarations ***
 
     Public Declare Function GetLastError Lib "kernel32" () As Int32
@@ -124,16 +124,16 @@ Module USB_IOminiA
     ''' BUF_SIZE bytes.
     ''' </summary>
     Public Function uSend_Receive(ByRef SendData() As Byte, ByRef SendLength As Integer, ByRef ReceiveData() As Byte, ByRef ReceiveLength As Integer, ByVal SendDelay As Int32, ByVal ReceiveDelay As Int32) As Int32
-        Dim written, mySendBuffAddr, myRecBuffAddr, origReceiveLength As Int32
+        Dim written, origReceiveLength As Int32, mySendBuffAddr, myRecBuffAddr As IntPtr
 
         Dim hnd_send, hnd_rec As System.Runtime.InteropServices.GCHandle
 
         'Convert the address of the pinned variables
         hnd_send = Runtime.InteropServices.GCHandle.Alloc(SendData, Runtime.InteropServices.GCHandleType.Pinned)
-        mySendBuffAddr = hnd_send.AddrOfPinnedObject.ToInt32()
+        mySendBuffAddr = hnd_send.AddrOfPinnedObject()
 
         hnd_rec = Runtime.InteropServices.GCHandle.Alloc(ReceiveData, Runtime.InteropServices.GCHandleType.Pinned)
-        myRecBuffAddr = hnd_rec.AddrOfPinnedObject.ToInt32()
+        myRecBuffAddr = hnd_rec.AddrOfPinnedObject()
 
         ' The requested count is kept because MPUSBRead replaces ReceiveLength.
         origReceiveLength = ReceiveLength
@@ -180,12 +180,12 @@ Module USB_IOminiA
         End If
     End Sub
     Public Function uSend(ByRef SendData() As Byte, ByRef SendLength As Integer, ByVal SendDelay As Int32) As Int32
-        Dim written, mySendBuffAddr As Int32
+        Dim written As Int32, mySendBuffAddr As IntPtr
         Dim hnd_send As System.Runtime.InteropServices.GCHandle
 
         'Convert the address of the pinned variables
         hnd_send = Runtime.InteropServices.GCHandle.Alloc(SendData, Runtime.InteropServices.GCHandleType.Pinned)
-        mySendBuffAddr = hnd_send.AddrOfPinnedObject.ToInt32()
+        mySendBuffAddr = hnd_send.AddrOfPinnedObject()
 
         If (myOutPipe <> INVALID_HANDLE_VALUE) And (myInPipe <> INVALID_HANDLE_VALUE) Then
 
@@ -206,14 +206,14 @@ Module USB_IOminiA
     ''' returns an empty string.
     ''' </summary>
     Public Function uGetStrUSB(ByVal tout As Int32) As String
-        Dim myRecBuffAddr As Int32
+        Dim myRecBuffAddr As IntPtr
         Dim i As Short
         Dim z As Short
         Dim buf As String
         Dim hnd_rec As System.Runtime.InteropServices.GCHandle
 
         hnd_rec = Runtime.InteropServices.GCHandle.Alloc(Rec_Buf, Runtime.InteropServices.GCHandleType.Pinned)
-        myRecBuffAddr = hnd_rec.AddrOfPinnedObject.ToInt32()
+        myRecBuffAddr = hnd_rec.AddrOfPinnedObject()
         buf = ""
         Sleep(1)
         If MPUSBRead(myInPipe, myRecBuffAddr, BUF_SIZE, LenRcv, tout) <> MPUSB_FAIL Then
@@ -300,14 +300,14 @@ Loop111:
     ''' gRcv.
     ''' </summary>
     Function uUSB_Read() As String
-        Dim myRecBuffAddr As Int32
+        Dim myRecBuffAddr As IntPtr
         Dim i As Short
         Dim z As Short
         Dim buf As String
         Dim hnd_rec As System.Runtime.InteropServices.GCHandle
 
         hnd_rec = Runtime.InteropServices.GCHandle.Alloc(Rec_Buf, Runtime.InteropServices.GCHandleType.Pinned)
-        myRecBuffAddr = hnd_rec.AddrOfPinnedObject.ToInt32()
+        myRecBuffAddr = hnd_rec.AddrOfPinnedObject()
         buf = ""
         If MPUSBRead(myInPipe, myRecBuffAddr, BUF_SIZE, LenRcv, 1000) <> MPUSB_FAIL Then
             For i = 0 To LenRcv - 1
