@@ -219,7 +219,7 @@ Dim PTNUM(2, 4) As Short
         Y0 = Y
 
         'Byte port
-        Y2 = CDbl(X) \ w * 2
+        Y2 = (CDbl(X) \ w) * 2
         RES = X Mod w
         ' The 24 lower bound ignores clicks near a cell's left edge, and Y2 <= 14 limits hits to
         ' bits 0 to 7.
