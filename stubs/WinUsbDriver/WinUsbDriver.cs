@@ -22,7 +22,6 @@ namespace WinUsbDriver
     public class DeviceInfo
     {
         public byte bulkInPipe;
-        public byte bulkOutPipe;
     }
 
     public class WinUsbDevice
@@ -44,7 +43,6 @@ namespace WinUsbDriver
         public bool InitializeDevice()
         {
             myDevInfo.bulkInPipe = 0x81;
-            myDevInfo.bulkOutPipe = 0x01;
             return open;
         }
 
