@@ -28,10 +28,11 @@ Module UsbIOminiA_Main
         DirData = "..\Dat\"
         Call frmUsbIOminiAMainInit()
 
+        ' Shown first, so that Load's default top comes before the saved position.
+        frmUsbIOminiAMain.Visible = True
         ' The ini holds twips, which are converted to pixels here.
         frmUsbIOminiAMain.Top = VB6.TwipsToPixelsY(IoFrmTop)
         frmUsbIOminiAMain.Left = VB6.TwipsToPixelsX(IoFrmLeft)
-        frmUsbIOminiAMain.Visible = True
         ' This loop never exits. The application ends only through End elsewhere.
         Do
             Application.DoEvents()
