@@ -51,6 +51,25 @@ namespace USB_IOminiA_IOM.Tests
             Tick();
         }
 
+        // Runs a click and closes each message box it shows, counting them.
+        int ClosingMessages(Action click)
+        {
+            int shown = 0;
+            var closer = new Timer { Interval = 50 };
+            closer.Tick += delegate
+            {
+                foreach (Form box in Application.OpenForms.Cast<Form>().Where(f => f != form).ToList())
+                {
+                    box.Close();
+                    shown++;
+                }
+            };
+            closer.Start();
+            click();
+            closer.Dispose();
+            return shown;
+        }
+
         void MouseDownOnOutBit(int bit)
         {
             var e = new MouseEventArgs(MouseButtons.Left, 1, 5 + 10 * bit + 5, 8, 0);
@@ -97,6 +116,9 @@ namespace USB_IOminiA_IOM.Tests
             form.cmbByteDT.Text = "C3";
             form.cmdByteOut.PerformClick();
             Assert.Equal(0xC3, Board("EO"));
+            form.cmbByteDT.Text = "";
+            form.cmdByteOut.PerformClick();
+            Assert.Equal(0xC3, Board("EO"));
         }
 
         [Fact]
@@ -110,6 +132,13 @@ namespace USB_IOminiA_IOM.Tests
             form.cmbBtOffBT.Text = "3";
             form.cmdBitOff.PerformClick();
             Assert.Equal(0x00, Board("EO"));
+            form.cmbBtOnBT.Text = "";
+            form.cmdBitOn.PerformClick();
+            Assert.Equal(0x00, Board("EO"));
+            Board("EO08");
+            form.cmbBtOffBT.Text = "";
+            form.cmdBitOff.PerformClick();
+            Assert.Equal(0x08, Board("EO"));
         }
 
         [Fact]
@@ -170,6 +199,28 @@ namespace USB_IOminiA_IOM.Tests
             form.cmdFBinput.PerformClick();
             Assert.Equal("96", form.lblFBoutDT.Text);
             Assert.Equal("3C", form.lblFBinpDT.Text);
+        }
+
+        // The link lost with the commands still enabled: the reads show the time-out message
+        // and leave the values shown as they were.
+        [Fact]
+        public void ReadsOnALostLinkShowTheTimeOutAndKeepTheValuesShown()
+        {
+            Open();
+            form.cmdIinput.PerformClick();
+            form.cmdQinput.PerformClick();
+            form.cmdFBinput.PerformClick();
+            IOminiA.OpenFlag = false;
+            IOminiA.gRcv = "";              // as a read that timed out leaves it
+            Assert.NotEqual(0, ClosingMessages(() =>
+            {
+                form.cmdIinput.PerformClick();
+                form.cmdQinput.PerformClick();
+                form.cmdFBinput.PerformClick();
+            }));
+            Assert.Equal("3C", form.lblInpData.Text);
+            Assert.Equal("00", form.lblQData.Text);
+            Assert.Equal("00" + "3C", form.lblFBoutDT.Text + form.lblFBinpDT.Text);
         }
 
         [Fact]

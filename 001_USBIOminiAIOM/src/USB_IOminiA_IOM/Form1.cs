@@ -145,10 +145,13 @@ namespace USB_IOminiA_IOM
         private void cmdByteOut_Click(System.Object sender, System.EventArgs e)
         {
             int port_data;
+            string dt;
 
             // A one-character entry is padded to two digits before parsing, so "5" is sent as
-            // 0x05.
-            port_data = HexToIntTow(RightStr("0" + cmbByteDT.Text, 2));
+            // 0x05. An empty entry gives "" and sends nothing.
+            dt = RightStr("0" + cmbByteDT.Text, 2);
+            if (dt == "") return;
+            port_data = HexToIntTow(dt);
 
             UsbIOminiA.IOminiA.PortOut(port_data);
         }
@@ -158,9 +161,11 @@ namespace USB_IOminiA_IOM
         //==============================
         private void cmdBitOn_Click(System.Object sender, System.EventArgs e)
         {
+            int bt;
+
             // The entry is parsed as decimal. The list only offers 0 to 7, where hex and decimal
-            // are the same, but free-typed text that is not a number throws.
-            UsbIOminiA.IOminiA.BitOn(Convert.ToInt32(cmbBtOnBT.Text));
+            // are the same; an empty entry or free-typed text that is not a number sends nothing.
+            if (int.TryParse(cmbBtOnBT.Text, out bt)) UsbIOminiA.IOminiA.BitOn(bt);
         }
 
         //==============================
@@ -168,7 +173,9 @@ namespace USB_IOminiA_IOM
         //==============================
         private void cmdBitOff_Click(System.Object sender, System.EventArgs e)
         {
-            UsbIOminiA.IOminiA.BitOff(Convert.ToInt32(cmbBtOffBT.Text));
+            int bt;
+
+            if (int.TryParse(cmbBtOffBT.Text, out bt)) UsbIOminiA.IOminiA.BitOff(bt);
         }
 
         //==============================
@@ -179,6 +186,7 @@ namespace USB_IOminiA_IOM
             int port_data;
 
             port_data = UsbIOminiA.IOminiA.PortIinp();
+            if (port_data < 0) return;      // a failed read leaves the shown value as it was
             lblInpData.Text = RightStr("0" + port_data.ToString("X"), 2);
         }
 
@@ -190,6 +198,7 @@ namespace USB_IOminiA_IOM
             int port_data;
 
             port_data = UsbIOminiA.IOminiA.PortQinp();
+            if (port_data < 0) return;      // a failed read leaves the shown value as it was
             lblQData.Text = RightStr("0" + port_data.ToString("X"), 2);
         }
 
@@ -202,7 +211,8 @@ namespace USB_IOminiA_IOM
 
             rtn = UsbIOminiA.IOminiA.GetIOblockData();
             // The first two characters of the block data are shown as the output byte and the next
-            // two as the input byte. A string shorter than 4 characters throws.
+            // two as the input byte. A failed request gives "" and leaves both as they were.
+            if (rtn == "") return;
             lblFBoutDT.Text = rtn.Substring(0, 2);
             lblFBinpDT.Text = rtn.Substring(2, 2);
         }
@@ -429,10 +439,10 @@ namespace USB_IOminiA_IOM
             int s;
 
             s = str.Length;
-            if (s >= 0)
+            if (s >= n)
             {
-                // n must not exceed the length of str, or Substring throws. The callers always add
-                // a leading "0" first, so a one-digit value like "A" becomes "0A".
+                // A string shorter than n gives "". The callers always add a leading "0" first,
+                // so a one-digit value like "A" becomes "0A".
                 str = str.Substring(s - n, n);
             }
             else

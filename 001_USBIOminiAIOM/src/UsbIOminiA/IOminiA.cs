@@ -374,10 +374,10 @@ namespace UsbIOminiA
         {
             Sleep(1);
             flg = UsbSndGetRep("EO", 0); 
-            if (flg != 0) TimeOutMessage();
+            if (flg != 0) { TimeOutMessage(); return -1; }
 
-            // The reply holds the port value as two hex digits at positions 3 and 4. It must be at
-            // least 5 characters long.
+            // The reply holds the port value as two hex digits at positions 3 and 4. A timeout or
+            // a closed device returns -1 instead.
             return HexToIntTow(gRcv.Substring(3, 2));
         }
 
@@ -425,7 +425,7 @@ namespace UsbIOminiA
         {
             Sleep(1);
             flg = UsbSndGetRep("EI", 0); 
-            if (flg != 0) TimeOutMessage();
+            if (flg != 0) { TimeOutMessage(); return -1; }
 
             return HexToIntTow(gRcv.Substring(3, 2));
         }
@@ -475,9 +475,10 @@ namespace UsbIOminiA
         public static string GetIOblockData()
         {
             int erFlg = UsbSndGetRep("FB", 0);
-            if (erFlg != 0) TimeOutMessage();
+            if (erFlg != 0) { TimeOutMessage(); return ""; }
 
-            // Positions 3 to 6 of the reply are returned as four hex characters, unconverted.
+            // Positions 3 to 6 of the reply are returned as four hex characters, unconverted. A
+            // timeout or a closed device returns "" instead.
             return gRcv.Substring(3, 4);
         }
 
