@@ -96,7 +96,9 @@ Module USB_IOminiA
             myInPipe = MPUSBOpen(Inst, vid_pid, in_pipe, MP_READ, 0)
             If (myOutPipe = INVALID_HANDLE_VALUE) Or (myInPipe = INVALID_HANDLE_VALUE) Then
                 MsgBox(Str(myOutPipe) & " " & Str(myInPipe) & " When open pipes, error occurs")
-                ' Both handles are marked invalid so later send and read calls skip the device.
+                ' An open write pipe is closed, and both handles are marked invalid so later send and
+                ' read calls skip the device.
+                If myOutPipe <> INVALID_HANDLE_VALUE Then MPUSBClose(myOutPipe)
                 myOutPipe = INVALID_HANDLE_VALUE
                 myInPipe = INVALID_HANDLE_VALUE
             Else
@@ -404,12 +406,15 @@ Loop111:
         uPortIinp = p
     End Function
     ''' <summary>
-    ''' The handles are closed without being reset. uOpenMPUSBDevice then overwrites both of them.
+    ''' The handles are closed and marked invalid, so that no event during the pause sends or reads
+    ''' through them. uOpenMPUSBDevice then sets both of them anew.
     ''' </summary>
     Private Sub uUSB_Close_ReOpen()
 
         MPUSBClose(myOutPipe)
         MPUSBClose(myInPipe)
+        myOutPipe = INVALID_HANDLE_VALUE
+        myInPipe = INVALID_HANDLE_VALUE
         ' uWaitH pumps window messages, so UI events can run and re-enter this module during the 1
         ' s pause.
         uWaitH(1000)
@@ -523,11 +528,12 @@ Loop100:
         uUsbSndGetRep = f
     End Function
     ''' <summary>
-    ''' gRcv receives the reply text. The returned value is erf, which uGetStrUSB does not itself
-    ''' set.
+    ''' gRcv receives the reply text. Returns 0 when a reply came and 1 when none came in time,
+    ''' and leaves the same value in erf.
     ''' </summary>
     Function uUsbGetRep(ByVal wt_tim As Int32) As Short
         gRcv = uGetStrUSB(wt_tim)
+        If gRcv = "" Then erf = 1 Else erf = 0
         uUsbGetRep = erf
     End Function
     Sub uMyConCommInit()

@@ -4,7 +4,8 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 ''' Startup, the link-state display loop, ini load and save, and sound cues.
 ''' </summary>
 Module UsbIOminiA_Main
-    Public ConFlg As Short, CloseF As Short
+    ' CloseF starts closed (-1): the form's timer runs from the form's creation, before Load.
+    Public ConFlg As Short, CloseF As Short = -1
     ''' <summary>
     ''' Fifteen spaces pad the status label text.
     ''' </summary>
@@ -50,7 +51,7 @@ Module UsbIOminiA_Main
     End Sub
 
     Sub frmUsbIOminiAMainInit()
-        Dim i As Short, savedLeft As Short, savedTop As Short
+        Dim i As Short, savedLeft As Int32, savedTop As Int32
         On Error GoTo frmUsbIOminiAMainInit_err
 
         ' GetAttr raises an error when the ini is missing, so the handler runs and the window

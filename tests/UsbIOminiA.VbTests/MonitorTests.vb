@@ -20,6 +20,7 @@ Public MustInherit Class MonitorTests
     Protected MustOverride ReadOnly Property OutputTable As Short
     Protected MustOverride ReadOnly Property Connected As Boolean
     Protected MustOverride Property SavedTop As Integer
+    Protected MustOverride Property SavedLeft As Integer
     Protected MustOverride Sub SetDataFolder(ByVal folder As String)
     Protected MustOverride Sub ReadPosition()
 
@@ -60,6 +61,19 @@ Public MustInherit Class MonitorTests
     Private Sub Open()
         form.cmdOpen.PerformClick()
         Tick()
+    End Sub
+
+    ' Runs an action and closes each message box it shows, so that a box fails the test, not hangs it.
+    Private Sub ClosingMessages(ByVal action As Action)
+        Dim closer As New Timer With {.Interval = 50}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible And f IsNot form).ToList()
+                                        box.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        action()
+        closer.Dispose()
     End Sub
 
     ' A mouse-down in the middle of an output bit's cell, in pixels (its handler works in twips).
@@ -196,13 +210,16 @@ Public MustInherit Class MonitorTests
         SetDataFolder(folder & Path.DirectorySeparatorChar)
         Open()
         form.Top = 120
+        form.Left = 2400    ' the right part of a wide screen: beyond 32767 twips
         Raise(form, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
         Assert.False(IsOpen)
-        Dim saved As Integer = SavedTop
+        Dim saved As Integer = SavedTop, savedX As Integer = SavedLeft
         Assert.NotEqual(0, saved)
         SavedTop = 0
-        ReadPosition()
+        SavedLeft = 0
+        ClosingMessages(AddressOf ReadPosition)
         Assert.Equal(saved, SavedTop)
+        Assert.Equal(savedX, SavedLeft)
         Directory.Delete(folder, True)
     End Sub
 End Class
@@ -238,6 +255,15 @@ Public Class WUmonTests
         End Get
         Set(ByVal value As Integer)
             UsbIOminiA_WUmon.IoFrmTop = value
+        End Set
+    End Property
+
+    Protected Overrides Property SavedLeft As Integer
+        Get
+            Return UsbIOminiA_WUmon.IoFrmLeft
+        End Get
+        Set(ByVal value As Integer)
+            UsbIOminiA_WUmon.IoFrmLeft = value
         End Set
     End Property
 
@@ -284,11 +310,29 @@ Public Class MonTests
         End Set
     End Property
 
+    Protected Overrides Property SavedLeft As Integer
+        Get
+            Return UsbIOminiA_Mon.IoFrmLeft
+        End Get
+        Set(ByVal value As Integer)
+            UsbIOminiA_Mon.IoFrmLeft = value
+        End Set
+    End Property
+
     Protected Overrides Sub SetDataFolder(ByVal folder As String)
         UsbIOminiA_Mon.DirData = folder
     End Sub
 
     Protected Overrides Sub ReadPosition()
         UsbIOminiA_Mon.frmUsbIOminiAMainInit()
+    End Sub
+
+    ' A read that gets no reply in time is a time-out, which the command's retry rests on.
+    <Fact>
+    Public Sub AReadWithNoReplyIsATimeOut()
+        form.cmdOpen.PerformClick()
+        form.cmdIinput.PerformClick()
+        Assert.Equal(1S, UsbIOminiA_Mon.uUsbGetRep(10))
+        Assert.Equal("", UsbIOminiA_Mon.gRcv)
     End Sub
 End Class
