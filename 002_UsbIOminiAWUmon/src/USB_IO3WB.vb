@@ -65,6 +65,11 @@ Module USB_IO3WB
 
                 If OpenFlag Then
                     success2 = myWinUsbDevice.InitializeDevice()
+                    ' A device that fails to initialise is closed again and not reported open.
+                    If success2 = False Then
+                        OpenFlag = False
+                        myWinUsbDevice.CloseDeviceHandle()
+                    End If
                 Else
 
                     MessageBox.Show("Device not found.")

@@ -101,11 +101,16 @@ namespace UsbIOminiA
                             OpenFlag = false;
                     }
 
-                    // InitializeDevice runs only after a handle was obtained. If the device was
-                    // already open, nothing here runs and true is returned.
+                    // InitializeDevice runs only after a handle was obtained, and a device that fails
+                    // it is closed again and not reported open. If the device was already open,
+                    // nothing here runs and true is returned.
                     if (OpenFlag )
                     {
-                        myWinUsbDevice.InitializeDevice();
+                        if (!myWinUsbDevice.InitializeDevice())
+                        {
+                            OpenFlag = false;
+                            myWinUsbDevice.CloseDeviceHandle();
+                        }
                     }
                     else
                         MessageBox.Show("Device not found.");
