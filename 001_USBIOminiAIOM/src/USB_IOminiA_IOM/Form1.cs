@@ -284,23 +284,23 @@ namespace USB_IOminiA_IOM
         // --------------------------------------
         private int HexToIntTow(String h)
         {
-            int HexToInt2;
+            int value;
 
             h = h.ToUpper();
             // Characters above '@' are treated as letters ('A' minus 55 is 10); all others are
             // treated as digits ('0' minus 48 is 0). Example: "5A" gives (5<<4)|10 = 90. Only the
             // first two characters are read, and non-hex input is not rejected.
             if (h[0] > '@')
-                HexToInt2 = h[0] - 55;
+                value = h[0] - 55;
             else
-                HexToInt2 = h[0] - 48;
-            HexToInt2 <<= 4;
+                value = h[0] - 48;
+            value <<= 4;
             if (h[1] > '@')
-                HexToInt2 |= h[1] - 55;
+                value |= h[1] - 55;
             else
-                HexToInt2 |= h[1] - 48;
+                value |= h[1] - 48;
 
-            return HexToInt2;
+            return value;
         }
 
         // --------------------------------------
@@ -383,7 +383,7 @@ namespace USB_IOminiA_IOM
         // --------------------------------------
         private void lblOut_MouseDown(System.Object sender, System.Windows.Forms.MouseEventArgs e)
         {
-            int i, bitData, j;
+            int i, bitPos, j;
             int X = e.X;
             int Y = e.Y;
             string wstr;
@@ -394,39 +394,39 @@ namespace USB_IOminiA_IOM
 
             X = X - 5;
 
-            bool f = false;
-            bool g = false;
+            bool xHit = false;
+            bool yHit = false;
 
-            // Each bit cell is pLen (10) pixels wide after the 5-pixel left offset; bitData is the
+            // Each bit cell is pLen (10) pixels wide after the 5-pixel left offset; bitPos is the
             // cell's start column in the two-character-per-bit text. Example: X=32 gives 27/10=2,
-            // so bitData=4, which is bit 2. pMax keeps bitData at 14 or below, which is bit 7.
-            bitData = X / pLen * 2;
+            // so bitPos=4, which is bit 2. pMax keeps bitPos at 14 or below, which is bit 7.
+            bitPos = X / pLen * 2;
             i = X % pLen;
-            if (0 <= i && i <= pLen && bitData < pMax)
-                f = true;
+            if (0 <= i && i <= pLen && bitPos < pMax)
+                xHit = true;
             else
-                f = false;
+                xHit = false;
             // Only the first yHig-pixel row (j == 0) counts as a hit, so clicks below the bit text
             // are ignored.
             j = Y / yHig;
             i = Y % yHig;
             if (0 <= i && i <= yHig && j == 0)
-                g = true;
+                yHit = true;
             else
-                g = false;
+                yHit = false;
 
-            if (f && g)
+            if (xHit && yHit)
             {
                 wstr = lblOut.Text;
                 // The toggle direction comes from the displayed text rather than the board, so it
                 // reflects the state from the last timer poll.
-                if (wstr.Substring(bitData, 2) == " 0")
+                if (wstr.Substring(bitPos, 2) == " 0")
                 {
-                    UsbIOminiA.IOminiA.BitOn(bitData / 2);
+                    UsbIOminiA.IOminiA.BitOn(bitPos / 2);
                 }
                 else
                 {
-                    UsbIOminiA.IOminiA.BitOff(bitData / 2);
+                    UsbIOminiA.IOminiA.BitOff(bitPos / 2);
                 }
             }
         }
@@ -455,22 +455,22 @@ namespace USB_IOminiA_IOM
         //==============================
         private int HexToInt(string h)
         {
-            int HexToInt, i;
+            int value, i;
 
-            HexToInt = 0;
+            value = 0;
             h = h.ToUpper();
             // The result shifts left by 4 after every digit except the last, so "1F" gives
             // 0x10|0xF = 31.
             for (i = 0; i < h.Length; i++)
             {
                 if (h[i] > '@')
-                    HexToInt |= h[i] - 55;
+                    value |= h[i] - 55;
                 else
-                    HexToInt |= h[i] - 48;
+                    value |= h[i] - 48;
                 if (i < h.Length - 1)
-                    HexToInt <<= 4;
+                    value <<= 4;
             }
-            return HexToInt;
+            return value;
         }
 
 

@@ -78,7 +78,7 @@ namespace UsbIOminiA
 //---------------------------------------------------------------
         public static bool FindMyDevice()
         {
-            bool b1;
+            bool found;
             string DevicePathName = "";
 
             try
@@ -87,12 +87,12 @@ namespace UsbIOminiA
                 {
                     Guid myWINUSB_DEMO_GUID;   //Local Guid varible.
                     myWINUSB_DEMO_GUID = new Guid(WINUSB_DEMO_GUID_STRING);    //Initialize Guid
-                    b1 = myDeviceManagement.FindDeviceFromGuid(myWINUSB_DEMO_GUID, ref DevicePathName);
-                    if (b1)
+                    found = myDeviceManagement.FindDeviceFromGuid(myWINUSB_DEMO_GUID, ref DevicePathName);
+                    if (found)
                     {
-                        bool b2;
-                        b2 = myWinUsbDevice.GetDeviceHandle(DevicePathName);
-                        if (b2)
+                        bool gotHandle;
+                        gotHandle = myWinUsbDevice.GetDeviceHandle(DevicePathName);
+                        if (gotHandle)
                         {
                             OpenFlag = true;
                             myDevicePathName = DevicePathName;
@@ -134,7 +134,7 @@ namespace UsbIOminiA
 //---------------------------------------------------------------
         public static bool SendDataViaTransfer(string sndStr)
         {
-            bool b1 = false;
+            bool success = false;
             uint BytesTransfered;
             string str1 = "";
             byte[] bSndBuf;
@@ -147,8 +147,8 @@ namespace UsbIOminiA
 
             BytesTransfered = Convert.ToUInt32(bSndBuf.Length);
 
-            b1 = myWinUsbDevice.SendViaBulkTransfer(ref bSndBuf, BytesTransfered);
-            return b1;
+            success = myWinUsbDevice.SendViaBulkTransfer(ref bSndBuf, BytesTransfered);
+            return success;
 
         }
 
@@ -161,11 +161,11 @@ namespace UsbIOminiA
 //---------------------------------------------------------------
         public static bool  ReadDataViaBulkTransfer()
          {
-            uint Times = 0;
-            uint length = Convert.ToUInt32(64);
+            uint bytesRead = 0;
+            uint length = 64;
 
-            bool b1 = false;
-            int vf;
+            bool success = false;
+            int len;
             
             ASCIIEncoding encoder2 = new ASCIIEncoding();
             string str1 = "";
@@ -173,20 +173,20 @@ namespace UsbIOminiA
             try
             {
                 myWinUsbDevice.ReadViaBulkTransfer(
-                                                Convert.ToByte(myWinUsbDevice.myDevInfo.bulkInPipe), 
+                                                myWinUsbDevice.myDevInfo.bulkInPipe, 
                                                  length , 
                                                  ref rcvbuffer, 
-                                                 ref Times, 
-                                                 ref b1);
-                if (b1 )
+                                                 ref bytesRead, 
+                                                 ref success);
+                if (success )
                 {
                    str1 = encoder2.GetString(rcvbuffer);
-                    vf = (int)Times;
-                    vf = vf - 1;
-                    // Times - 1 drops the last received byte. GetString decoded all 64 bytes, so
+                    len = (int)bytesRead;
+                    len = len - 1;
+                    // bytesRead - 1 drops the last received byte. GetString decoded all 64 bytes, so
                     // this also cuts off stale buffer data. A success with zero bytes gives -1,
                     // and Substring then throws into the catch below.
-                    str1 =  str1.Substring(0,vf);
+                    str1 =  str1.Substring(0,len);
                     gRcv =  str1;
                     
                 }
@@ -203,7 +203,7 @@ namespace UsbIOminiA
                 Application.Exit();
                 throw;
             }
-            return b1;
+            return success;
         }
 
 //---------------------------------------------------------------
@@ -215,7 +215,7 @@ namespace UsbIOminiA
 //---------------------------------------------------------------
         public static bool SendAndReceiveViaBulkTransfers(string sndStr)
          {
-            bool b1 = false;
+            bool success = false;
             uint ToBeTransfered;
             string str1 =""; 
 
@@ -229,10 +229,10 @@ namespace UsbIOminiA
                 ToBeTransfered = Convert.ToUInt32(bSndBuf.Length);
                 if (OpenFlag )
                 {
-                    b1 = myWinUsbDevice.SendViaBulkTransfer(ref bSndBuf, ToBeTransfered);
+                    success = myWinUsbDevice.SendViaBulkTransfer(ref bSndBuf, ToBeTransfered);
 
                     // &= evaluates both sides, so the read is attempted even when the send failed.
-                    b1 &= ReadDataViaBulkTransfer();
+                    success &= ReadDataViaBulkTransfer();
                 }
                    
              }
@@ -240,7 +240,7 @@ namespace UsbIOminiA
              {
                  throw;
              }
-            return b1;
+            return success;
           }
 
 
@@ -295,12 +295,12 @@ namespace UsbIOminiA
 //---------------------------------------------------------------
          public static void USB_Write(string WrtMes)
          {
-             bool bol;
+             bool success;
 
             if( OpenFlag )
             {
-                bol = SendDataViaTransfer(WrtMes);
-                if(! bol )
+                success = SendDataViaTransfer(WrtMes);
+                if(! success )
                 {
                     // Clearing OpenFlag makes later UsbSndGetRep calls return -1 without touching
                     // the device.
@@ -571,7 +571,7 @@ namespace UsbIOminiA
         {
             int erFlg;
 
-            int ii = 0;
+            int retries = 0;
             
             // -1 means not open. Callers treat any nonzero result as a timeout.
             if(!OpenFlag) return -1;
@@ -593,11 +593,11 @@ namespace UsbIOminiA
                 IomFlg = true;
                 if (erFlg == 0) break;
 
-                if (ii >= 1){
+                if (retries >= 1){
                     TimeOutMessage(); 
                     break;
                 }
-                ii++;
+                retries++;
                 UerrR++;
                 USB_Close_ReOpen();
                 // This read's result is not used. gRcv is overwritten again by the resent
