@@ -81,9 +81,8 @@ Module USB_IOminiA
         ' Opens the write pipe on the first instance 0-255 that accepts it, then opens the read
         ' pipe on that same instance.
         NumOfDevices = MPUSBGetDeviceCount(vid_pid)
-        ' erf is 0 only after both pipes open. Any other value means the open failed, which is the
-        ' reverse of MPUSB_SUCCESS.
-        erf = MPUSB_SUCCESS
+        ' erf is 0 only after both pipes open; 1 means the open failed.
+        erf = 1
         If NumOfDevices > 0 Then
             Inst = 0
             Do
