@@ -269,7 +269,6 @@ Module USB_IOminiA
     ''' the retries.
     ''' </summary>
     Sub uUSB_Write(ByVal WrtMes As String)
-        Dim buf As String
         Dim i As Short
         Dim cnt As Short
         cnt = 0
@@ -287,7 +286,7 @@ Loop111:
                     cnt = cnt + 1
                     UerrN = UerrN + 1
                     ' Drains a pending reply with a 10 ms read before the pipes are reopened.
-                    buf = uGetStrUSB(10)
+                    uGetStrUSB(10)
                     uUSB_Close_ReOpen()
                     GoTo Loop111
                 End If
@@ -360,8 +359,6 @@ Loop111:
         OutTbl(0) = DT
     End Sub
     Function uPortQinp() As Short
-        Dim p As Short
-
         Sleep(1)
         flg = uUsbSndGetRep("EO", 0)
         If flg <> 0 Then
@@ -369,8 +366,7 @@ Loop111:
         End If
         ' Characters 4-5 of the reply are read as hex, so "xxx3C" gives 60. A reply shorter than 4
         ' characters gives 0.
-        p = Val("&H" & Mid(gRcv, 4, 2))
-        uPortQinp = p
+        uPortQinp = Val("&H" & Mid(gRcv, 4, 2))
     End Function
     Sub uBitOn(ByRef bt As Short)
 
@@ -394,15 +390,12 @@ Loop111:
         OutTbl(0) = OutTbl(0) And Not (2 ^ bt)
     End Sub
     Function uPortIinp() As Short
-        Dim p As Short
-
         Sleep(1)
         flg = uUsbSndGetRep("EI", 0)
         If flg <> 0 Then
             uTimeOutMessage()
         End If
-        p = Val("&H" & Mid(gRcv, 4, 2))
-        uPortIinp = p
+        uPortIinp = Val("&H" & Mid(gRcv, 4, 2))
     End Function
     ''' <summary>
     ''' The handles are closed and marked invalid, so that no event during the pause sends or reads
@@ -432,14 +425,12 @@ Loop111:
 
     Function uGetIOblockData() As String
         Dim f As Short
-        Dim Inblk As String
 
         f = uUsbSndGetRep("FB", 0)
         If f <> 0 Then
             uTimeOutMessage()
         End If
-        Inblk = Mid(gRcv, 4)
-        uGetIOblockData = Inblk
+        uGetIOblockData = Mid(gRcv, 4)
     End Function
     ''' <summary>
     ''' No command is sent here; it only waits for a reply. The wait is tout*10+100 ms, so tout=5
@@ -484,10 +475,7 @@ Loop111:
     ''' timeout occurred.
     ''' </summary>
     Sub uTimeOutMessage()
-        Dim m As String
-
-        m = "Time Out! Review TimeOut value and Rerun."
-        uDspErrMs(m)
+        uDspErrMs("Time Out! Review TimeOut value and Rerun.")
         End
     End Sub
     ''' <summary>
@@ -496,7 +484,6 @@ Loop111:
     ''' </summary>
     Function uUsbSndGetRep(ByVal Cm As String, ByVal tout As Short) As Short
         Dim cnt As Short, f As Short
-        Dim buf As String
         If OpenFlg = False Then
             uUsbSndGetRep = -1
             Exit Function
@@ -519,7 +506,7 @@ Loop100:
                 ' Here the pipes are reopened before a stale reply is drained with a 10 ms read.
                 ' The retry then resends the command from the start.
                 Call uUSB_Close_ReOpen()
-                buf = uGetStrUSB(10)
+                uGetStrUSB(10)
                 GoTo Loop100
             End If
             uTimeOutMessage()
@@ -539,7 +526,7 @@ Loop100:
 
         System.Windows.Forms.Application.DoEvents()
         uUSB_Write("ET")
-        Dim rc As String = uUsbGetRep(1000)
+        uUsbGetRep(1000)
     End Sub
     ''' <summary>
     ''' tw is in milliseconds. The loop keeps pumping messages, so the UI stays live while it waits.

@@ -99,7 +99,7 @@ frmUsbIOminiAMainSave_err:
         MsgBox(m)
     End Sub
     Sub PlaySound(ByRef n As Short)
-        Dim w As String, i As Short
+        Dim w As String
 
         w = ""
         Select Case n
@@ -119,10 +119,10 @@ frmUsbIOminiAMainSave_err:
                 w = "ClickSnd2"
         End Select
         With frmUsbIOminiAMain
-            ' Only codes 0-5 play, so ClickSnd2 and unknown codes stay silent.
-            If n < 6 Then
+            ' Only codes below ClickSnd2 play, so ClickSnd2 and unknown codes stay silent.
+            If n < ClickSnd2 Then
                 ' Flag 1 is SND_ASYNC, so playback does not block the caller.
-                i = sndPlaySound(DirData + w + ".wav", 1)
+                sndPlaySound(DirData + w + ".wav", 1)
             End If
         End With
     End Sub

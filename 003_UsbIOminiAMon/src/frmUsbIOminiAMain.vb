@@ -57,8 +57,6 @@ Friend Class frmUsbIOminiAMain
 	' Form Position memory
 	' for USB-IOmini-A
     Private Sub frmUsbIOminiAMain_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		IoFrmTop = VB6.PixelsToTwipsY(Me.Top)
 		IoFrmLeft = VB6.PixelsToTwipsX(Me.Left)
 
@@ -68,7 +66,6 @@ Friend Class frmUsbIOminiAMain
 			'Not Closed
 			USB_IOminiA.uUSB_Close()
 		End If
-        eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub frmUsbIOminiAMain_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -80,16 +77,13 @@ Friend Class frmUsbIOminiAMain
 	' Sound Play
 	Private Sub SetPortEnable()
 
-		Dim SndNo As Short
-
 		If CloseF = 0 Then
 			Me.lblOut(0).Enabled = True
 			Me.lblInp(0).Enabled = True
 
 		End If
 
-		SndNo = 5
-		PlaySound(SndNo)
+		PlaySound(ClickSnd)
 	End Sub
 
 	Private Sub TimIOM_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TimIOM.Tick
@@ -116,56 +110,52 @@ Friend Class frmUsbIOminiAMain
 
 	' USB-IOmini-A Data Display
 	Public Sub DisplayIOM(ByRef Recv As String)
-		Dim BitCng As Boolean
+		Dim BitSet As Boolean
 
 		' Block INP
 		ReformIOB(Recv)
 
-		Dim LenTxt As String
+		Dim LblTxt As String
 		Dim BitCnt As Short
 		Dim BtNo As Short
 
 
 		'Input(Block)
-		LenTxt = Me.lblInp(0).Text
+		LblTxt = Me.lblInp(0).Text
 		' Bit n sits at characters 2n+1..2n+2, bit 0 leftmost. The label text must keep at least
 		' 16 characters, as in " 1 1 1 1 1 1 1 1".
 		For BitCnt = 0 To 15 Step 2
 			BtNo = BitCnt \ 2
-			BitCng = USB_IOminiA.BlkInTbl(0) And 2 ^ BtNo
-			If BitCng Then
-				Mid(LenTxt, BitCnt + 1, 2) = " 1"
+			BitSet = USB_IOminiA.BlkInTbl(0) And 2 ^ BtNo
+			If BitSet Then
+				Mid(LblTxt, BitCnt + 1, 2) = " 1"
 			Else
-				Mid(LenTxt, BitCnt + 1, 2) = " 0"
+				Mid(LblTxt, BitCnt + 1, 2) = " 0"
 			End If
 		Next
-		Me.lblInp(0).Text = LenTxt
+		Me.lblInp(0).Text = LblTxt
 
 		'Display Output Read
-		LenTxt = Me.lblOut(0).Text
+		LblTxt = Me.lblOut(0).Text
 		For BitCnt = 0 To 15 Step 2
 			BtNo = BitCnt \ 2
-			BitCng = USB_IOminiA.OutTbl(0) And 2 ^ BtNo
-			If BitCng Then
-				Mid(LenTxt, BitCnt + 1, 2) = " 1"
+			BitSet = USB_IOminiA.OutTbl(0) And 2 ^ BtNo
+			If BitSet Then
+				Mid(LblTxt, BitCnt + 1, 2) = " 1"
 			Else
-				Mid(LenTxt, BitCnt + 1, 2) = " 0"
+				Mid(LblTxt, BitCnt + 1, 2) = " 0"
 			End If
 		Next
-		Me.lblOut(0).Text = LenTxt
+		Me.lblOut(0).Text = LblTxt
 
 	End Sub
 
 
 	' Bit Port Output
 	Private Sub lblOut_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblOut.MouseDown
-		' This maps MouseButtons to the VB6 code: Left is &H100000, which gives 1.
-		Dim Button As Short = eventArgs.Button \ &H100000
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		Dim Index As Short = lblOut.GetIndex(eventSender)
-		Dim r_Renamed(16) As Byte
 
 		Dim BitW As Single
 		Dim xp1 As Single
@@ -174,17 +164,14 @@ Friend Class frmUsbIOminiAMain
 		Dim YV2 As Single
 		Dim BitNo As Short
 		Dim Ch1 As Single
-		Dim Ch2 As Short
+		Dim XFlg As Short
 		Dim YFlg As Short
 		Dim tmp As String
-
-		Dim Sy As Single
 
 		BitW = 152
 		'More one lblX on Left Data
 		xp1 = X - 7
 
-		Sy = Y
 		' X is in twips and each bit column is 152 twips wide. Ch1 is the bit's character offset
 		' in the label text. Example: X = 400 gives xp1 = 393 and 393 \ 152 = 2, so Ch1 = 4, which
 		' is bit 2.
@@ -192,14 +179,14 @@ Friend Class frmUsbIOminiAMain
 		xp2 = xp1 Mod BitW ' Bit class decision
 		' A hit needs both the column offset (24..168) and the text offset (at most 14, bit 7).
 		' True stored in a Short is -1, so the And below is nonzero only when both flags are set.
-		If (24 <= xp2) And (xp2 <= 168) And (Ch1 <= 14) Then Ch2 = True
+		If (24 <= xp2) And (xp2 <= 168) And (Ch1 <= 14) Then XFlg = True
 
-		YV1 = Sy \ BitW
-		YV2 = Sy Mod BitW
+		YV1 = Y \ BitW
+		YV2 = Y Mod BitW
 		' Only the first 152-twip row counts, and only 24..144 twips down within it.
 		If (24 <= YV2) And (YV2 <= 144) And (YV1 = 0) Then YFlg = True
 
-		If (Ch2 And YFlg) Then
+		If (XFlg And YFlg) Then
 			tmp = Me.lblOut(Index).Text
 			' The toggle direction comes from the displayed text, which the timer refreshes every
 			' 100 ms, not from a fresh device read.
@@ -210,7 +197,7 @@ Friend Class frmUsbIOminiAMain
 				BitNo = Ch1 \ 2
 				USB_IOminiA.uBitOff(BitNo)
 			End If
-			PlaySound(5)
+			PlaySound(ClickSnd)
 		End If
 
 
@@ -294,7 +281,7 @@ errHandler:
 
 
 		' Empty text gives 0.
-		Dt = Val("&" & "H" & cmbByteDT.Text)
+		Dt = Val("&H" & cmbByteDT.Text)
 
 		USB_IOminiA.uPortOut(Dt)
 	End Sub
