@@ -125,8 +125,6 @@ Module USB_IO3WB
         Dim MS As Boolean
         Dim dataBuffer(63) As Byte
         Dim timeout As UInteger = 50
-        Dim upp As Integer = 0
-        Dim Rxbuff As String = ""
         Dim i As Integer
 
         Dim enc As System.Text.ASCIIEncoding
@@ -207,8 +205,7 @@ Module USB_IO3WB
     End Sub
 
     Public Function uUSB_Read() As String
-        Dim success As Boolean
-        success = uReadDataViaBulkTransfer()
+        uReadDataViaBulkTransfer()
         uUSB_Read = gRcv
     End Function
 
@@ -234,7 +231,6 @@ Module USB_IO3WB
         OutTbl(0) = DT
     End Sub
     Public Function uPortQinp() As Short
-        Dim ps As Short
         Sleep(1)
         flg = uUsbSndGetRep("EO", 0)
         If flg <> 0 Then Call uTimeOutMessage()
@@ -261,7 +257,6 @@ Module USB_IO3WB
 
     End Sub
     Public Function uPortIinp() As Short
-        Dim ps As Short
         Sleep(1)
         flg = uUsbSndGetRep("EI", 0)
         If flg <> 0 Then Call uTimeOutMessage()
@@ -351,8 +346,7 @@ Module USB_IO3WB
     End Sub
     Public Function uUsbSndGetRep(ByVal Cm As String, ByVal tout As Short) As Short
 
-        Dim rCr As String
-        Dim res, R, upp As Short
+        Dim R, cnt As Short
 
 
         ' Returns -1 when closed. Callers treat any nonzero result as a timeout and end the
@@ -380,15 +374,14 @@ Module USB_IO3WB
             IomFlg = True
 
             If R = 0 Then Exit Do
-            If upp >= 1 Then
+            If cnt >= 1 Then
                 Call uTimeOutMessage()
                 Exit Do
             End If
-            upp = upp + 1
+            cnt = cnt + 1
             UerrR = UerrR + 1   'For debug
             uUSB_Close_ReOpen()
             Call uReadDataViaBulkTransfer()
-            rCr = gRcv
 
         Loop
         uUsbSndGetRep = R
@@ -415,11 +408,9 @@ Module USB_IO3WB
 
 
     Private Sub uMyConCommInit()
-        Dim dipm As String
-
         Application.DoEvents()
         uUSB_Write("ET")
-        dipm = uUsbGetRep(1000)
+        uUsbGetRep(1000)
 
     End Sub
     Dim waitStartTick As Integer

@@ -7,8 +7,6 @@ Module UsbIOminiA_Main
     Public DirData As String
     <STAThread()> _
     Public Sub Main()
-        Dim srn As String
-
         ' This path is relative to the current working directory.
         DirData = ("..\Dat\")
         Call frmUsbIO3MainInit()
@@ -41,7 +39,7 @@ Module UsbIOminiA_Main
 
         'Continue Data
 
-        Dim i, j, k, fo As Short
+        Dim i, savedLeft, savedTop, fo As Short
 
         On Error GoTo Open_Error
 
@@ -56,15 +54,15 @@ Module UsbIOminiA_Main
 
         ' The read order must match the WriteLine in frmUsbIO3MainSave: top, left, a spare field,
         ' ComMod.
-        Input(fo, k)
-        Input(fo, j)
+        Input(fo, savedTop)
+        Input(fo, savedLeft)
         Input(fo, i)
         Input(fo, ComMod)
         FileClose(fo)
 
         On Error GoTo 0
-        IoFrmTop = k
-        IoFrmLeft = j
+        IoFrmTop = savedTop
+        IoFrmLeft = savedLeft
 
         Exit Sub
 
@@ -83,7 +81,7 @@ _End:
     Sub frmUsbIO3MainSave()
 
         'Continue Data
-        Dim i, fo As Short
+        Dim i As Short
         i = 0
         On Error GoTo Open_Error
 
@@ -124,8 +122,6 @@ Open_Error:
     Public Const ClickSnd2 As Short = 6
     Public Sub PlaySound(ByRef n As Short)
         Dim w As String
-        Dim s, bb As Short
-        s = 0
         w = ""
         Select Case n
 
@@ -145,9 +141,10 @@ Open_Error:
                 w = "ClickSnd2"
         End Select
         With frmUsbIOminiAMain
-            ' Only sounds 0 to 5 play. Flag 1 is SND_ASYNC, so the call returns without waiting.
-            If n < 6 Then
-                s = sndPlaySound(DirData & w & ".wav", 1)
+            ' Only sounds below ClickSnd2 play. Flag 1 is SND_ASYNC, so the call returns without
+            ' waiting.
+            If n < ClickSnd2 Then
+                sndPlaySound(DirData & w & ".wav", 1)
             End If
         End With
 

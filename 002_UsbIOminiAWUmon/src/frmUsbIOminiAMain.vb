@@ -71,9 +71,6 @@ Dim PTNUM(2, 4) As Short
     End Sub
 
     Private Sub frmUsbIO3Main_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-
         ' The position is stored before the device is closed, and the device is closed only if it
         ' was opened.
         IoFrmTop = Me.Top
@@ -81,7 +78,6 @@ Dim PTNUM(2, 4) As Short
         frmUsbIO3MainSave()
 
         If OpenFlag = True Then uUSB_Close()
-        eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub frmUsbIO3Main_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
@@ -96,7 +92,6 @@ Dim PTNUM(2, 4) As Short
 
     '--- set Port Enable ---
     Private Sub SetPortEnable()
-        Dim K As Short
 
         If OpenFlag = True Then
             lblOut(0).Enabled = True
@@ -104,8 +99,7 @@ Dim PTNUM(2, 4) As Short
         End If
 
 
-        K = 5
-        PlaySound(K) ' play beep sound (80ms)
+        PlaySound(ClickSnd) ' play beep sound (80ms)
 
     End Sub
 
@@ -180,34 +174,25 @@ Dim PTNUM(2, 4) As Short
     Private Sub lblOut_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblOut.MouseDown
         ' Mouse X and Y are converted to twips, so the 152 cell width and the 24 to 168 and 24 to
         ' 144 bands below are twip values, not pixels.
-        Dim Button As Short = eventArgs.Button \ &H100000
-        Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
         Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
         Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
         Dim Index As Short = lblOut.GetIndex(eventSender)
 
-        Dim Y0 As Single
-        Dim Y2 As Single
+        Dim Ch1 As Single
         Dim RES As Single
-        Dim B0 As Short
-        Dim B2 As Short
+        Dim XFlg As Short
+        Dim YFlg As Short
 
-        'Label width, height
+        'Label width
         Dim w As Single
-        Dim h As Single
 
         'work
-        Dim X0 As Single
-        Dim XX As Single
         Dim YY As Single
 
 
         Dim LID As String
         Dim J As Short
-        Dim K As Short
-
-        Dim BT(16) As Byte
 
 
         'W Size
@@ -216,39 +201,37 @@ Dim PTNUM(2, 4) As Short
 
         '---Left Side jagged hand Y direction ---
         X = X - 7
-        Y0 = Y
 
         'Byte port
-        Y2 = (CDbl(X) \ w) * 2
+        Ch1 = (CDbl(X) \ w) * 2
         RES = X Mod w
-        ' The 24 lower bound ignores clicks near a cell's left edge, and Y2 <= 14 limits hits to
+        ' The 24 lower bound ignores clicks near a cell's left edge, and Ch1 <= 14 limits hits to
         ' bits 0 to 7.
-        If (24 <= RES And RES <= 168 And Y2 <= 14) Then B0 = -1
+        If (24 <= RES And RES <= 168 And Ch1 <= 14) Then XFlg = -1
 
 
         '-- Bit port --
-        YY = CDbl(Y0) \ w
-        RES = Y0 Mod w
+        YY = CDbl(Y) \ w
+        RES = Y Mod w
         ' Only the first 152-twip row counts, and clicks near its top or bottom edge are ignored.
-        If (24 <= RES And RES <= 144 And YY = 0) Then B2 = -1
+        If (24 <= RES And RES <= 144 And YY = 0) Then YFlg = -1
 
         '---bit port Process ---
-        If (B0 And B2) Then
+        If (XFlg And YFlg) Then
 
             LID = lblOut(Index).Text
 
             ' The toggle follows the label text from the last poll, not a fresh device read, so a
             ' stale display sends the opposite command.
-            If Mid(LID, Y2 + 1, 2) = " 0" Then
-                J = Y2 \ 2
+            If Mid(LID, Ch1 + 1, 2) = " 0" Then
+                J = Ch1 \ 2
                 Call uBitOn(J)
             Else
-                J = Y2 \ 2
+                J = Ch1 \ 2
                 Call uBitOff(J)
             End If
 
-            J = 5
-            PlaySound(J) ' play beep sound (80ms)
+            PlaySound(ClickSnd) ' play beep sound (80ms)
 
         End If
 
@@ -317,8 +300,8 @@ Dim PTNUM(2, 4) As Short
 
         ' OLE colours are stored as BGR, so &H8080FF is RGB(255,128,128), the same colour the
         ' designer gives lblConf.
-        CObj(Me.Controls.Item("lblConf")).BackColor = System.Drawing.ColorTranslator.FromOle(&H8080FF)
-        CObj(Me.Controls.Item("lblConf")).Text = "               Comm Off"
+        Me.Controls.Item("lblConf").BackColor = System.Drawing.ColorTranslator.FromOle(&H8080FF)
+        Me.Controls.Item("lblConf").Text = "               Comm Off"
 
 
         lblOut(0).Enabled = False
