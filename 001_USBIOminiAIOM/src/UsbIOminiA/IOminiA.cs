@@ -165,7 +165,7 @@ namespace UsbIOminiA
             uint length = 64;
 
             bool success = false;
-            int len;
+            int replyLen;
             
             ASCIIEncoding encoder2 = new ASCIIEncoding();
             string str1 = "";
@@ -181,12 +181,12 @@ namespace UsbIOminiA
                 if (success )
                 {
                    str1 = encoder2.GetString(rcvbuffer);
-                    len = (int)bytesRead;
-                    len = len - 1;
+                    replyLen = (int)bytesRead;
+                    replyLen = replyLen - 1;
                     // bytesRead - 1 drops the last received byte. GetString decoded all 64 bytes, so
                     // this also cuts off stale buffer data. A success with zero bytes gives -1,
                     // and Substring then throws into the catch below.
-                    str1 =  str1.Substring(0,len);
+                    str1 =  str1.Substring(0,replyLen);
                     gRcv =  str1;
                     
                 }
